@@ -1,0 +1,44 @@
+Option Explicit On
+
+Imports VB = Microsoft.VisualBasic
+
+Module modJPEG_VIEWER1
+    Friend g_tblLibraryTag() As Integer
+
+    Friend Const g_cnsTitle As String = "シンプルJPEGビューワ"          'このプログラムのタイトル
+
+    Friend MessageBox2 As New clsMessageBox2R
+    '
+    ' 概要　：  拡張子の確認
+    '
+    ' 戻り値：  True  ⇒ 対応拡張子  False ⇒　非対応拡張子
+    '
+    Friend Function FP_CheckExtention( _
+                                      ByVal strFileName As String _
+                                      ) As Boolean
+        Dim strExtention As String
+
+        ' The extension keeps its dot and is empty when absent, so such names fall to Case Else;
+        ' ToUpper makes matching ignore case.
+        strExtention = System.IO.Path.GetExtension(strFileName).ToUpper()
+
+        Select Case strExtention
+            Case ".JPEG", ".JPG", ".BMP", ".PNG", ".TIF", ".TIFF", ".JFIF", ".GIF"
+                FP_CheckExtention = True
+            Case Else
+                FP_CheckExtention = False
+        End Select
+    End Function
+    '
+    ' 概要　：  メッセージの追加
+    '
+    Friend Sub GP_AppendMessage( _
+                            ByRef strMSG As String, _
+                            ByRef strADDMSG As String _
+                            )
+        ' A line break goes in only between messages, so the text never starts with an empty line.
+        If strMSG.Length <> 0 Then strMSG = strMSG & vbCrLf
+
+        strMSG = strMSG & strADDMSG
+    End Sub
+End Module
