@@ -41,4 +41,19 @@ Module modJPEG_VIEWER1
 
         strMSG = strMSG & strADDMSG
     End Sub
+    '
+    ' 概要　：  Windows の DPI 設定に合わせてフォームと各コントロールのサイズを調整
+    '
+    Friend Sub GP_AdjustFormSizeByDpi3( _
+                                       ByVal frmTarget As Form _
+                                       )
+        Dim sngScale As Single
+
+        ' The dialogs are laid out at 96 dpi, so the screen's DPI over 96 is the factor.
+        Using objGraphics As Graphics = Graphics.FromHwnd(IntPtr.Zero)
+            sngScale = objGraphics.DpiX / 96.0F
+        End Using
+
+        If sngScale <> 1.0F Then frmTarget.Scale(New SizeF(sngScale, sngScale))
+    End Sub
 End Module
