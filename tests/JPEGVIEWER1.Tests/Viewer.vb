@@ -1,0 +1,179 @@
+Imports System.IO
+Imports System.Reflection
+Imports JPEG_VIEWER1
+
+''' <summary>
+''' The program's main form, created and shown in the test's thread as the program does, driven
+''' through its own events (menu items, keys, clicks, drops). The modal messages and dialogs it
+''' opens are answered from a queue, and the messages' texts are kept.
+''' </summary>
+''' <remarks>
+''' Form_Shown reads the process's command line. In the test host that is the host's own, which
+''' names no picture, so every start first warns 「有効な画像ファイルが選択されていません。」; the
+''' constructor answers that warning.
+''' </remarks>
+Friend NotInheritable Class Viewer
+    Implements IDisposable
+
+    Private Const g_cnsFlags As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public
+
+    Friend ReadOnly Form As frmJPEG_VIEWER1
+    Friend ReadOnly Messages As New List(Of String)
+    ''' <summary>A DialogResult answers the next message; an Action(Of Form) acts on the next dialog.</summary>
+    Private ReadOnly g_queAnswer As New Queue(Of Object)
+    Private ReadOnly g_lstSeen As New List(Of Form)
+    Private WithEvents g_tmrWatch As New Timer With {.Interval = 50}
+
+    Friend Shared ReadOnly Property Settings As JPEG_VIEWER1.My.MySettings
+        Get
+            Return JPEG_VIEWER1.My.Settings
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' Resets the user settings, lets the test change them, then starts the main form.
+    ''' </summary>
+    Friend Sub New(Optional ByVal setup As Action(Of JPEG_VIEWER1.My.MySettings) = Nothing)
+        Settings.Reset()
+        If setup IsNot Nothing Then setup(Settings)
+        ' What a previous run of the program would have saved, after its first start upgraded them.
+        Settings.UpdateRequired = False
+        Settings.Save()
+        g_tmrWatch.Start()
+        Answer(DialogResult.OK)
+        Form = New frmJPEG_VIEWER1()
+        Form.Show()
+        Pump(Function() CBool(Field("g_swShown")))
+        g_queAnswer.Clear()
+        Messages.Clear()
+    End Sub
+
+    ''' <summary>Queues answers for the next messages, in order.</summary>
+    Friend Sub Answer(ByVal ParamArray results() As DialogResult)
+        For Each result As DialogResult In results
+            g_queAnswer.Enqueue(result)
+        Next
+    End Sub
+
+    ''' <summary>Queues what the user does in the next modal dialog.</summary>
+    Friend Sub Answer(ByVal act As Action(Of Form))
+        g_queAnswer.Enqueue(act)
+    End Sub
+
+    Private Sub g_tmrWatch_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles g_tmrWatch.Tick
+        For Each frmOpen As Form In Application.OpenForms.Cast(Of Form).ToList()
+            If Not frmOpen.Modal OrElse Not frmOpen.Visible OrElse g_lstSeen.Contains(frmOpen) Then Continue For
+            g_lstSeen.Add(frmOpen)
+            Dim objAnswer As Object = If(g_queAnswer.Count > 0, g_queAnswer.Dequeue(), Nothing)
+            Dim fldText As FieldInfo = frmOpen.GetType().GetField("msgbox_text", g_cnsFlags)
+            If fldText IsNot Nothing Then
+                Messages.Add(CStr(fldText.GetValue(frmOpen)))
+                frmOpen.DialogResult = If(TypeOf objAnswer Is DialogResult, CType(objAnswer, DialogResult), DialogResult.Cancel)
+            ElseIf TypeOf objAnswer Is Action(Of Form) Then
+                frmOpen.BeginInvoke(objAnswer, frmOpen)
+            Else
+                frmOpen.Close()
+            End If
+        Next
+    End Sub
+
+    ''' <summary>Runs the message loop until the condition holds; fails after the time.</summary>
+    Friend Shared Sub Pump(ByVal condition As Func(Of Boolean), Optional ByVal seconds As Double = 15)
+        Dim dteEnd As Date = Now.AddSeconds(seconds)
+        Do Until condition()
+            If Now > dteEnd Then Throw New TimeoutException("The form did not get there in time.")
+            Application.DoEvents()
+            Threading.Thread.Sleep(10)
+        Loop
+    End Sub
+
+    ''' <summary>Runs the message loop for a while.</summary>
+    Friend Shared Sub Wait(ByVal milliseconds As Integer)
+        Dim dteEnd As Date = Now.AddMilliseconds(milliseconds)
+        Pump(Function() Now > dteEnd)
+    End Sub
+
+    Friend Function Field(ByVal name As String) As Object
+        Return GetType(frmJPEG_VIEWER1).GetField(name, g_cnsFlags).GetValue(Form)
+    End Function
+
+    Friend Sub SetField(ByVal name As String, ByVal value As Object)
+        GetType(frmJPEG_VIEWER1).GetField(name, g_cnsFlags).SetValue(Form, value)
+    End Sub
+
+    ''' <summary>Calls one of the form's own private methods.</summary>
+    Friend Function [Call](ByVal name As String, ByVal ParamArray args() As Object) As Object
+        Return GetType(frmJPEG_VIEWER1).GetMethod(name, g_cnsFlags).Invoke(Form, args)
+    End Function
+
+    ''' <summary>Raises a control's event the way Windows Forms does, through its On… method.</summary>
+    Friend Shared Sub Raise(ByVal target As Object, ByVal name As String, ByVal args As EventArgs)
+        target.GetType().GetMethod(name, g_cnsFlags).Invoke(target, New Object() {args})
+    End Sub
+
+    ''' <summary>The right-click menu item with the tag, at any depth.</summary>
+    Friend Function Item(ByVal tag As Integer) As ToolStripMenuItem
+        Return FindItem(Form.ContextMenuStrip1.Items, tag)
+    End Function
+
+    Private Shared Function FindItem(ByVal items As ToolStripItemCollection, ByVal tag As Integer) As ToolStripMenuItem
+        For Each itmMenu As ToolStripItem In items
+            If TypeOf itmMenu Is ToolStripMenuItem Then
+                If Equals(itmMenu.Tag, tag) Then Return CType(itmMenu, ToolStripMenuItem)
+                Dim itmFound As ToolStripMenuItem = FindItem(CType(itmMenu, ToolStripMenuItem).DropDownItems, tag)
+                If itmFound IsNot Nothing Then Return itmFound
+            End If
+        Next
+        Return Nothing
+    End Function
+
+    ''' <summary>Clicks the right-click menu item with the tag.</summary>
+    Friend Sub Menu(ByVal tag As Integer)
+        Item(tag).PerformClick()
+    End Sub
+
+    Friend Sub Key(ByVal keyData As Keys)
+        Raise(Form, "OnKeyDown", New KeyEventArgs(keyData))
+    End Sub
+
+    ''' <summary>A left click on the picture shown.</summary>
+    Friend Sub ClickPicture()
+        Dim picShown As PictureBox = CType(Field("g_currPictureBox"), PictureBox)
+        Raise(picShown, "OnMouseUp", New MouseEventArgs(MouseButtons.Left, 1, 10, 10, 0))
+    End Sub
+
+    ''' <summary>Drops files and folders onto the window.</summary>
+    Friend Sub Drop(ByVal ParamArray paths() As String)
+        Dim objData As New DataObject(DataFormats.FileDrop, paths)
+        Raise(Form, "OnDragDrop", New DragEventArgs(objData, 0, 0, 0, DragDropEffects.Copy, DragDropEffects.Copy))
+    End Sub
+
+    ''' <summary>The file name of the picture shown.</summary>
+    Friend ReadOnly Property Shown As String
+        Get
+            Dim objEntry As Object = CType(Field("g_tblFile"), Array).GetValue(CInt(Field("g_tblFileIX")))
+            Return Path.GetFileName(CStr(objEntry.GetType().GetField("FILENAME").GetValue(objEntry)))
+        End Get
+    End Property
+
+    Friend ReadOnly Property ToolTip As String
+        Get
+            Return CStr(Field("g_strToolTipText"))
+        End Get
+    End Property
+
+    Friend ReadOnly Property Count As Integer
+        Get
+            Return CInt(Field("g_tblFileMAX")) + 1
+        End Get
+    End Property
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        If Not Form.IsDisposed Then
+            Form.Close()
+            Pump(Function() Form.IsDisposed)
+        End If
+        g_tmrWatch.Dispose()
+    End Sub
+
+End Class
