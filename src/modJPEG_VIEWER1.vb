@@ -50,7 +50,7 @@ Module modJPEG_VIEWER1
         Dim sngScale As Single
 
         ' The dialogs are laid out at 96 dpi, so the screen's DPI over 96 is the factor.
-        Using objGraphics As Graphics = Graphics.FromHwnd(IntPtr.Zero)
+        Using objGraphics As Graphics = frmTarget.CreateGraphics()
             sngScale = objGraphics.DpiX / 96.0F
         End Using
 
