@@ -190,4 +190,282 @@ Public Class JobTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub Job06_AnyIntervalDialogWarnsOnNoChangeAndAsksOnEscAfterAChange()
+        Using objViewer As New Viewer()
+            With objViewer
+                Named(objViewer, 2)
+                .Answer(Sub(f)
+                            With CType(f, dlgSetInterval)
+                                .BTN_OK.PerformClick()
+                                .NUD_INTERVAL.Value = 45
+                                .BTN_OK.PerformClick()
+                            End With
+                        End Sub)
+                .Answer(DialogResult.OK)
+                .Menu(99)
+                Assert.Equal({"どの項目も入力／変更が行なわれていません。"}, .Messages)
+                Assert.Equal(45000, .Form.Timer1.Interval)
+                Assert.True(.Item(99).Checked)
+
+                Dim blnStayed As Boolean
+                .Answer(Sub(f)
+                            CType(f, dlgSetInterval).NUD_INTERVAL.Value = 30
+                            Viewer.Escape(f)
+                            blnStayed = f.Visible
+                            Viewer.Escape(f)
+                        End Sub)
+                ' Mono asks twice for one Esc that is answered No: once as the button's
+                ' DialogResult closes the form, once as its Click handler closes it.
+                .Answer(DialogResult.No, DialogResult.No, DialogResult.Yes)
+                .Menu(99)
+                Assert.True(blnStayed)
+                Assert.Equal(4, .Messages.Count)
+                Assert.All(.Messages.Skip(1), Sub(m) Assert.StartsWith("「キャンセル」が選択されました。", m))
+                Assert.Equal(45000, .Form.Timer1.Interval)
+            End With
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Job09_TheSimpleWindowTakesEachPicturesShapeAroundItsCentreAndMovesWithIt()
+        Dim strFolder As String = NewFolder()
+        Using objViewer As New Viewer()
+            With objViewer
+                .Call("GP_GetDragFiles", New String() {ProgramPath, Make(strFolder, "wide.jpg", 300, 240), Make(strFolder, "tall.jpg", 240, 300), Make(strFolder, "big.jpg", 1200, 600)}, False, Nothing)
+                .Menu(4001)
+                Assert.Equal(FormBorderStyle.None, .Form.FormBorderStyle)
+                Assert.Equal(New Size(300, 240), .Form.Size)
+                Dim ptCentre As Point = .Form.Location + New Size(150, 120)
+                Dim intFadein As Integer = CInt(.Field("g_intCntFadein"))
+                .Menu(1000)
+                Assert.Equal(New Size(240, 300), .Form.Size)
+                Assert.Equal(ptCentre, .Form.Location + New Size(120, 150))
+                Assert.Equal(intFadein + 1, CInt(.Field("g_intCntFadein")))
+                .Menu(7000)
+                .Menu(1000)
+                Assert.Equal(New Size(600, 300), .Form.Size)
+                Assert.Equal(ptCentre, .Form.Location + New Size(300, 150))
+                Assert.Equal(intFadein + 1, CInt(.Field("g_intCntFadein")))
+
+                Dim picShown As PictureBox = CType(.Field("g_currPictureBox"), PictureBox)
+                Dim ptBefore As Point = .Form.Location
+                Viewer.Raise(picShown, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, 10, 10, 0))
+                Viewer.Raise(picShown, "OnMouseMove", New MouseEventArgs(MouseButtons.Left, 0, 40, 30, 0))
+                Assert.Equal(ptBefore + New Size(30, 20), .Form.Location)
+
+                .Menu(4000)
+                Assert.Equal(FormBorderStyle.Sizable, .Form.FormBorderStyle)
+                Assert.Equal(New Size(600, 600), .Form.ClientSize)
+            End With
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Job10_AlwaysOnTopAndTheToolTipFollowTheMenu()
+        Using objViewer As New Viewer()
+            With objViewer
+                Named(objViewer, 1)
+                .Menu(5000)
+                Assert.True(.Form.TopMost)
+                Assert.True(.Item(5000).Checked)
+                Dim picShown As PictureBox = CType(.Field("g_currPictureBox"), PictureBox)
+                Assert.Equal(.ToolTip, .Form.ToolTip1.GetToolTip(picShown))
+                .Menu(6010)
+                Assert.Equal("", .Form.ToolTip1.GetToolTip(picShown))
+                .Menu(6010)
+                Assert.Equal(.ToolTip, .Form.ToolTip1.GetToolTip(picShown))
+            End With
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Job11_MinimiseAndRestoreWithAndWithoutTheTray()
+        Using objViewer As New Viewer()
+            With objViewer
+                Named(objViewer, 2)
+                .Menu(9996)
+                Viewer.Pump(Function() .Item(9996).Text = "最小化から復帰")
+                Assert.Equal(FormWindowState.Minimized, .Form.WindowState)
+                Assert.False(.Form.Timer1.Enabled)
+                .ActivateByWindowManager()
+                Viewer.Pump(Function() .Item(9996).Text = "最小化")
+                Assert.True(.Form.Timer1.Enabled)
+
+                .Menu(6000)
+                .Menu(9996)
+                Viewer.Pump(Function() Not .Form.Visible)
+                Assert.True(.Form.NotifyIcon1.Visible)
+                Viewer.Raise(.Form.NotifyIcon1, "OnMouseUp", New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
+                Viewer.Pump(Function() .Item(9996).Text = "最小化")
+                Assert.True(.Form.Visible)
+                Assert.False(.Form.NotifyIcon1.Visible)
+                Assert.Equal(FormWindowState.Normal, .Form.WindowState)
+            End With
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Job12_TheListIsSavedAsANewLibraryOrReplacesTheSelectedOne()
+        Using objViewer As New Viewer()
+            With objViewer
+                Named(objViewer, 2)
+                .Answer(Sub(f)
+                            CType(f, dlgSaveLibrary).TXT_TITLE.Text = "旅行"
+                            CType(f, dlgSaveLibrary).BTN_OK.PerformClick()
+                        End Sub)
+                .Menu(7800)
+                Assert.Equal("旅行", Viewer.Settings.LibraryTitle01)
+                Assert.Equal(3, Viewer.Settings.LibraryList01.Count)
+                Assert.True(.Item(7501).Checked)
+                Assert.Equal("旅行", .Item(7501).Text)
+
+                .Answer(Sub(f)
+                            With CType(f, dlgSaveLibrary)
+                                .OPT_MODE_REP.Checked = True
+                                .TXT_TITLE.Text = "旅行2"
+                                .BTN_OK.PerformClick()
+                            End With
+                        End Sub)
+                .Menu(7800)
+                Assert.Equal("旅行2", Viewer.Settings.LibraryTitle01)
+                Assert.Equal("", Viewer.Settings.LibraryTitle02)
+                Assert.Empty(.Messages)
+            End With
+        End Using
+    End Sub
+
+    ''' <summary>Libraries A (folder a, 1 picture) and B (folder b, 3 pictures, last seen the second).</summary>
+    Private Shared Sub TwoLibraries(ByVal s As JPEG_VIEWER1.My.MySettings)
+        Dim strA As String = NewFolder(), strB As String = NewFolder()
+        Make(strA, "a.jpg")
+        Make(strB, "b1.jpg") : Make(strB, "b2.jpg") : Make(strB, "b3.jpg")
+        s.LibraryTitle01 = "A"
+        s.LibraryList01 = New Collections.Specialized.StringCollection From {strA}
+        s.LibraryTitle02 = "B"
+        s.LibraryList02 = New Collections.Specialized.StringCollection From {strB}
+        s.LibraryCurrIndex02 = 1
+    End Sub
+
+    <Fact>
+    Public Sub Job13_ALibraryOpensFromTheMenuAndResumesAfterTheLastPictureSeen()
+        Using objViewer As New Viewer(AddressOf TwoLibraries)
+            With objViewer
+                .Call("GP_SetLibraryMenu")
+                Assert.True(.Item(7502).Available)
+                Assert.False(.Item(7503).Available)
+                .Menu(7502)
+                Assert.Equal(3, .Count)
+                Assert.Equal(2, CInt(.Field("g_tblFileIX")))
+                Assert.True(.Item(7502).Checked)
+                .Menu(7501)
+                Assert.Equal("a.jpg", .Shown)
+            End With
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Job14_DeleteTheCurrentLibraryOrClearThemAllAfterAYes()
+        Using objViewer As New Viewer(AddressOf TwoLibraries)
+            With objViewer
+                .Menu(7502)
+                .Menu(7890)
+                Assert.Equal("", Viewer.Settings.LibraryTitle02)
+                Assert.Empty(Viewer.Settings.LibraryList02)
+                Assert.Equal(0, .Count)
+                Assert.Equal("A", Viewer.Settings.LibraryTitle01)
+                .Answer(DialogResult.No)
+                .Menu(7899)
+                Assert.Equal("A", Viewer.Settings.LibraryTitle01)
+                .Answer(DialogResult.Yes)
+                .Menu(7899)
+                Assert.Equal("", Viewer.Settings.LibraryTitle01)
+                Assert.False(.Item(7501).Available)
+            End With
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Job15_OptionsAreSavedAtOnceAndTheSquareShapeHolds()
+        Using objViewer As New Viewer(Sub(s) s.FormSize = New Size(500, 400))
+            With objViewer
+                .Menu(8520)
+                Assert.Equal(1, Viewer.Settings.ShowImageAtOnce)
+                Assert.True(.Item(8520).Checked)
+                .Menu(8550)
+                Assert.True(Viewer.Settings.ShowSquareForm)
+                Assert.Equal(.Form.ClientSize.Width, .Form.ClientSize.Height)
+                Viewer.Raise(.Form, "OnResizeBegin", EventArgs.Empty)
+                .Form.ClientSize = New Size(540, 380)
+                Viewer.Raise(.Form, "OnResizeEnd", EventArgs.Empty)
+                Assert.Equal(New Size(540, 540), .Form.ClientSize)
+                .Menu(8540)
+                Assert.False(Viewer.Settings.ShowSquareForm)
+            End With
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Job16_ClosingSavesTheChoicesAndTheNextStartOffersTheList()
+        Dim strFolder As String = NewFolder()
+        Make(strFolder, "p1.jpg") : Make(strFolder, "p2.jpg")
+        Using objViewer As New Viewer()
+            objViewer.Drop(strFolder)
+            objViewer.Menu(3001)
+            objViewer.Menu(20)
+        End Using
+        ' What the program's exit and next start do with the settings file.
+        Viewer.Settings.Save()
+        Viewer.Settings.Reload()
+        Assert.True(Viewer.Settings.Shuffle)
+        Assert.Equal(20000, Viewer.Settings.Interval)
+        Assert.Contains(strFolder, Viewer.Settings.ListJPEG.Cast(Of String))
+        Using objViewer As New Viewer(fresh:=False)
+            With objViewer
+                .Answer(DialogResult.Yes)
+                .Call("GP_LoadFileList")
+                Assert.Equal({"前回保存されている画像リストから表示を続けますか？"}, .Messages)
+                Assert.Equal(2, .Count)
+                Assert.Contains("[シャッフルモード]", .ToolTip)
+                Assert.Equal(20000, .Form.Timer1.Interval)
+            End With
+        End Using
+        Using objViewer As New Viewer(Sub(s) s.ShowImageAtOnce = 2, fresh:=False)
+            objViewer.Call("GP_LoadFileList")
+            Assert.Empty(objViewer.Messages)
+            Assert.Equal(0, objViewer.Count)
+            Assert.Empty(Viewer.Settings.ListJPEG)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Job21_CloseWaitsForTheSlideshowThenEnds()
+        Using objViewer As New Viewer()
+            With objViewer
+                Named(objViewer, 2)
+                .Key(Keys.Escape)
+                Assert.False(.Form.IsDisposed)
+                Assert.Equal(300, .Form.Timer1.Interval)
+                Viewer.Pump(Function() .Form.IsDisposed, 3)
+            End With
+        End Using
+        Using objViewer As New Viewer()
+            objViewer.Menu(9999)
+            Assert.True(objViewer.Form.IsDisposed)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Job23_SuspendStopsTheSlideshowAndResumeRestartsIt()
+        Using objViewer As New Viewer()
+            With objViewer
+                Named(objViewer, 2)
+                .Call("SystemEvents_PowerModeChanged", Nothing, New Microsoft.Win32.PowerModeChangedEventArgs(Microsoft.Win32.PowerModes.Suspend))
+                Assert.False(.Form.Timer1.Enabled)
+                .Call("SystemEvents_PowerModeChanged", Nothing, New Microsoft.Win32.PowerModeChangedEventArgs(Microsoft.Win32.PowerModes.Resume))
+                Assert.True(.Form.Timer1.Enabled)
+            End With
+        End Using
+    End Sub
+
 End Class

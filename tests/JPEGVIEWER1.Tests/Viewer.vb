@@ -31,10 +31,11 @@ Friend NotInheritable Class Viewer
     End Property
 
     ''' <summary>
-    ''' Resets the user settings, lets the test change them, then starts the main form.
+    ''' Starts the main form on the saved settings. Unless the test goes on from an earlier run,
+    ''' they are reset first; the test may change them.
     ''' </summary>
-    Friend Sub New(Optional ByVal setup As Action(Of JPEG_VIEWER1.My.MySettings) = Nothing)
-        Settings.Reset()
+    Friend Sub New(Optional ByVal setup As Action(Of JPEG_VIEWER1.My.MySettings) = Nothing, Optional ByVal fresh As Boolean = True)
+        If fresh Then Settings.Reset()
         If setup IsNot Nothing Then setup(Settings)
         ' What a previous run of the program would have saved, after its first start upgraded them.
         Settings.UpdateRequired = False
@@ -134,6 +135,22 @@ Friend NotInheritable Class Viewer
 
     Friend Sub Key(ByVal keyData As Keys)
         Raise(Form, "OnKeyDown", New KeyEventArgs(keyData))
+    End Sub
+
+    ''' <summary>Esc in a dialog: the key that Windows Forms hands to its CancelButton.</summary>
+    Friend Shared Sub Escape(ByVal dialog As Form)
+        dialog.GetType().GetMethod("ProcessDialogKey", g_cnsFlags).Invoke(dialog, New Object() {Keys.Escape})
+    End Sub
+
+    ''' <summary>
+    ''' Asks the window manager, through xdotool, to activate the main window, as a click on its
+    ''' task button does. Mono's X11 window for the whole form is the one the manager knows.
+    ''' </summary>
+    Friend Sub ActivateByWindowManager()
+        Dim typHwnd As Type = GetType(Form).Assembly.GetType("System.Windows.Forms.Hwnd")
+        Dim objHwnd As Object = typHwnd.GetMethod("ObjectFromHandle").Invoke(Nothing, New Object() {Form.Handle})
+        Dim ptrWindow As IntPtr = CType(typHwnd.GetProperty("WholeWindow").GetValue(objHwnd), IntPtr)
+        Process.Start("xdotool", "windowactivate " & ptrWindow.ToString()).WaitForExit()
     End Sub
 
     ''' <summary>A left click on the picture shown.</summary>
