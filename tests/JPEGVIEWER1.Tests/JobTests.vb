@@ -468,4 +468,92 @@ Public Class JobTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub Job20_TheVersionDialogShowsTheProgramOverItsWindowAndCloses()
+        Using objViewer As New Viewer()
+            With objViewer
+                For Each blnByEsc As Boolean In {True, False}
+                    .Menu(9100)
+                    Dim dlgVersion As dlgShowVersion = Application.OpenForms.OfType(Of dlgShowVersion).Single()
+                    Viewer.Pump(Function() dlgVersion.Visible)
+                    Assert.Same(.Form, dlgVersion.Owner)
+                    Assert.Equal(.Form.Left + (.Form.Width - dlgVersion.Width) \ 2, dlgVersion.Left)
+                    Assert.Equal("シンプルJPEGビューワ", dlgVersion.LBL_TITLE.Text)
+                    Assert.Equal("バージョン 1.0.0.0", dlgVersion.LBL_VERSION.Text)
+                    Assert.StartsWith("Copyright", dlgVersion.LBL_COPYRIGHT.Text)
+                    Assert.NotEmpty(dlgVersion.LBL_DESCRIPTION.Text)
+                    If blnByEsc Then Viewer.Escape(dlgVersion) Else dlgVersion.BTN_OK.PerformClick()
+                    Viewer.Pump(Function() dlgVersion.IsDisposed)
+                Next
+            End With
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Job17_TheDesktopShortcutIsMadeAfterAYesAndDeletedWhenItExists()
+        Dim strDesktop As String = NewFolder()
+        Environment.SetEnvironmentVariable("XDG_DESKTOP_DIR", strDesktop)
+        Dim strLink As String = Path.Combine(strDesktop, "シンプルJPEGビューワ.lnk")
+        Using objViewer As New Viewer()
+            With objViewer
+                .Answer(DialogResult.No)
+                .Menu(8000)
+                Assert.False(File.Exists(strLink))
+                .Answer(DialogResult.Yes)
+                .Menu(8000)
+                Assert.Equal(2, .Messages.Count)
+                Assert.StartsWith("デスクトップショートカットを作成しますか？", .Messages(1))
+                Dim shtLink As IWshRuntimeLibrary.IWshShortcut = (New IWshRuntimeLibrary.WshShellClass).CreateShortcut(strLink)
+                Assert.Equal(Application.ExecutablePath, shtLink.TargetPath)
+                .Answer(DialogResult.Yes)
+                .Menu(8000)
+                Assert.StartsWith("デスクトップショートカットは既に作成されています。", .Messages(2))
+                Assert.False(File.Exists(strLink))
+                Assert.Equal(3, .Messages.Count)
+            End With
+        End Using
+    End Sub
+
+    ''' <summary>A shortcut at linkPath that leads to target.</summary>
+    Private Shared Function Shortcut(ByVal linkPath As String, ByVal target As String) As String
+        Dim shtLink As IWshRuntimeLibrary.IWshShortcut = (New IWshRuntimeLibrary.WshShellClass).CreateShortcut(linkPath)
+        shtLink.TargetPath = target
+        shtLink.Save()
+        Return linkPath
+    End Function
+
+    <Fact>
+    Public Sub Job18_ShortcutsLeadToTheirTargetFolderOrFile()
+        Dim strTarget As String = NewFolder(), strOther As String = NewFolder(), strHolder As String = NewFolder()
+        Make(strTarget, "t1.jpg") : Make(strTarget, "t2.jpg")
+        Dim strFile As String = Make(strOther, "single.png")
+        Make(strHolder, "own.bmp")
+        Shortcut(Path.Combine(strHolder, "to target.lnk"), strTarget)
+        Using objViewer As New Viewer()
+            With objViewer
+                .Drop(Shortcut(Path.Combine(NewFolder(), "folder.lnk"), strTarget))
+                Assert.Equal(2, .Count)
+                .Answer(DialogResult.No)
+                .Drop(Shortcut(Path.Combine(NewFolder(), "file.lnk"), strFile))
+                Assert.Equal(1, .Count)
+                Assert.Equal("single.png", .Shown)
+                .Answer(DialogResult.No)
+                .Drop(strHolder)
+                Assert.Equal(3, .Count)
+            End With
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Job19_HelpHandsTheTextBesideTheProgramToTheSystemAndShowsAFailure()
+        Dim strHelp As String = Path.Combine(Path.GetDirectoryName(ProgramPath), "シンプルJPEGビューワ.txt")
+        Assert.Contains("シンプルJPEGビューワ", File.ReadAllText(strHelp))
+        Using objViewer As New Viewer()
+            objViewer.Menu(9000)
+            ' Mono here finds the text but opens no document: Process.Start fails, and the
+            ' program shows why (a missing text would read "Cannot find the specified file").
+            Assert.Equal({"Access denied"}, objViewer.Messages)
+        End Using
+    End Sub
+
 End Class
