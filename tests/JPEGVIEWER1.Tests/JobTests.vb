@@ -556,4 +556,56 @@ Public Class JobTests
         End Using
     End Sub
 
+    ''' <summary>Starts the program itself, with its settings and log under home.</summary>
+    Private Shared Function StartProgram(ByVal home As String, ByVal ParamArray args() As String) As Process
+        Dim psiProgram As New ProcessStartInfo("mono", """" & ProgramPath & """ " & String.Join(" ", args)) With {.UseShellExecute = False}
+        psiProgram.EnvironmentVariables("HOME") = home
+        psiProgram.EnvironmentVariables("XDG_DATA_HOME") = Path.Combine(home, "data")
+        psiProgram.EnvironmentVariables("XDG_CONFIG_HOME") = Path.Combine(home, "config")
+        Return Process.Start(psiProgram)
+    End Function
+
+    Private Shared Function FindFile(ByVal folder As String, ByVal name As String) As String
+        If Not Directory.Exists(folder) Then Return Nothing
+        Return Directory.GetFiles(folder, name, SearchOption.AllDirectories).FirstOrDefault()
+    End Function
+
+    <Fact>
+    Public Sub Job22_AnUnhandledErrorIsLoggedShownAndEndsTheProgram()
+        Dim strHome As String = NewFolder(), strFolder As String = NewFolder()
+        Make(strFolder, "p.jpg")
+        ' A first run writes the settings file; it is then spoilt with a library index past the
+        ' twenty slots, which the next start trips over while it reloads the saved list.
+        Dim strConfig As String = Nothing
+        Using prcFirst As Process = StartProgram(strHome)
+            Viewer.Pump(Function()
+                            strConfig = FindFile(Path.Combine(strHome, "data"), "user.config")
+                            Return strConfig IsNot Nothing
+                        End Function, 30)
+            Threading.Thread.Sleep(500)
+            prcFirst.Kill()
+            prcFirst.WaitForExit()
+        End Using
+        Dim xmlConfig As XDocument = XDocument.Load(strConfig)
+        Dim xmlSettings = xmlConfig.Descendants("setting").ToDictionary(Function(x) x.Attribute("name").Value, Function(x) x.Element("value"))
+        xmlSettings("CurrLibIndex").Value = "20"
+        xmlSettings("ShowImageAtOnce").Value = "1"
+        xmlSettings("ListJPEG").ReplaceNodes(XElement.Parse("<ArrayOfString><string>" & strFolder & "</string></ArrayOfString>"))
+        xmlConfig.Save(strConfig)
+
+        Using prcProgram As Process = StartProgram(strHome)
+            Dim strLog As String = Nothing
+            Viewer.Pump(Function()
+                            strLog = FindFile(Path.Combine(strHome, "config"), "JPEGVIEWER1.log")
+                            Return strLog IsNot Nothing AndAlso File.ReadAllText(strLog).Contains("Index was outside the bounds of the array.")
+                        End Function, 30)
+            ' The message 「システムエラー(例外)が発生しました。」 waits for its OK.
+            Threading.Thread.Sleep(1500)
+            Assert.False(prcProgram.HasExited)
+            Process.Start("xdotool", "key Return").WaitForExit()
+            Assert.True(prcProgram.WaitForExit(15000))
+            Assert.Equal(0, prcProgram.ExitCode)
+        End Using
+    End Sub
+
 End Class

@@ -88,6 +88,11 @@ Friend NotInheritable Class Viewer
         Loop
     End Sub
 
+    ''' <summary>What Application.Run does when its queue runs dry (DoEvents does not, on Mono).</summary>
+    Friend Shared Sub GoIdle()
+        GetType(Application).GetMethod("RaiseIdle", BindingFlags.Static Or BindingFlags.Public).Invoke(Nothing, New Object() {EventArgs.Empty})
+    End Sub
+
     ''' <summary>Runs the message loop for a while.</summary>
     Friend Shared Sub Wait(ByVal milliseconds As Integer)
         Dim dteEnd As Date = Now.AddMilliseconds(milliseconds)
