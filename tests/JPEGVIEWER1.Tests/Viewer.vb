@@ -93,19 +93,9 @@ Friend NotInheritable Class Viewer
         GetType(Application).GetMethod("RaiseIdle", BindingFlags.Static Or BindingFlags.Public).Invoke(Nothing, New Object() {EventArgs.Empty})
     End Sub
 
-    ''' <summary>Runs the message loop for a while.</summary>
-    Friend Shared Sub Wait(ByVal milliseconds As Integer)
-        Dim dteEnd As Date = Now.AddMilliseconds(milliseconds)
-        Pump(Function() Now > dteEnd)
-    End Sub
-
     Friend Function Field(ByVal name As String) As Object
         Return GetType(frmJPEG_VIEWER1).GetField(name, g_cnsFlags).GetValue(Form)
     End Function
-
-    Friend Sub SetField(ByVal name As String, ByVal value As Object)
-        GetType(frmJPEG_VIEWER1).GetField(name, g_cnsFlags).SetValue(Form, value)
-    End Sub
 
     ''' <summary>Calls one of the form's own private methods.</summary>
     Friend Function [Call](ByVal name As String, ByVal ParamArray args() As Object) As Object
