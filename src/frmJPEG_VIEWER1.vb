@@ -1786,7 +1786,7 @@ Public Class frmJPEG_VIEWER1
         If Array.IndexOf(g_tblInterval, intinterval) < 0 Then intinterval = g_cnsTagIntervalFree
         ' Same mapping as the opacity tags: 0.85 becomes 185. CInt rounds off floating-point
         ' error.
-        Dim intOpacity As Integer = CInt(Me.Opacity * 100 + 100)
+        Dim intOpacity As Integer = CInt(g_dblOpacity * 100 + 100)
         For Each itmUpd As Object In ContextMenuStrip1.Items
             If TypeOf itmUpd Is ToolStripMenuItem Then
                 Dim Tag As Object = CType(itmUpd, ToolStripMenuItem).Tag

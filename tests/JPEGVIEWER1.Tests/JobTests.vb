@@ -16,6 +16,7 @@ Public Class JobTests
                                           s.Shuffle = True
                                           s.Interval = 20000
                                           s.ShowToolTip = False
+                                          s.Opacity = 0.8
                                       End Sub)
             With objViewer
                 Assert.Equal(New Size(420, 360), .Form.ClientSize)
@@ -26,6 +27,7 @@ Public Class JobTests
                 Assert.False(.Item(3000).Checked)
                 Assert.False(.Item(6010).Checked)
                 Assert.True(.Item(20).Checked)
+                Assert.True(.Item(180).Checked)
                 Assert.Same(.Form.ContextMenuStrip1, .Form.NotifyIcon1.ContextMenuStrip)
                 Assert.NotNull(.Form.Icon)
             End With
