@@ -900,6 +900,13 @@ Public Class frmJPEG_VIEWER1
         End If
     End Sub
     '==================================================================================================
+    ' METHOD :: PictureBox Paint イベントハンドラ
+    Private Sub PictureBox_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles PictureBox1.Paint, PictureBox2.Paint
+        ' Mono copies the double buffer to the screen before its drawing is flushed; a picture
+        ' drawn unscaled over the whole box was then never shown in the borderless window.
+        e.Graphics.Flush()
+    End Sub
+    '==================================================================================================
     ' METHOD :: Timer1 Tick イベントハンドラ
     Private Sub Timer1_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles Timer1.Tick
         If Not g_swDrawing Then

@@ -154,6 +154,27 @@ Friend NotInheritable Class Viewer
         Raise(picShown, "OnMouseUp", New MouseEventArgs(MouseButtons.Left, 1, 10, 10, 0))
     End Sub
 
+    ''' <summary>
+    ''' Whether the display, read over the window, holds the pixels of the picture shown at its own size
+    ''' (DrawToBitmap would paint afresh and miss a paint that never reached the screen).
+    ''' </summary>
+    Friend Function ScreenShowsPicture() As Boolean
+        Dim bmpPicture As Bitmap = CType(CType(Field("g_currPictureBox"), PictureBox).Image, Bitmap)
+        Using bmpScreen As New Bitmap(bmpPicture.Width, bmpPicture.Height)
+            Using grpScreen As Graphics = Graphics.FromImage(bmpScreen)
+                grpScreen.CopyFromScreen(Form.Location, Point.Empty, bmpPicture.Size)
+            End Using
+            Dim cntSame As Integer = 0
+            For x As Integer = 0 To bmpPicture.Width - 1 Step 3
+                For y As Integer = 0 To bmpPicture.Height - 1 Step 3
+                    Dim clrScreen As Color = bmpScreen.GetPixel(x, y), clrPicture As Color = bmpPicture.GetPixel(x, y)
+                    If Math.Abs(CInt(clrScreen.R) - clrPicture.R) + Math.Abs(CInt(clrScreen.G) - clrPicture.G) + Math.Abs(CInt(clrScreen.B) - clrPicture.B) < 24 Then cntSame += 1
+                Next
+            Next
+            Return cntSame * 9 > bmpPicture.Width * bmpPicture.Height * 0.9
+        End Using
+    End Function
+
     ''' <summary>Drops files and folders onto the window.</summary>
     Friend Sub Drop(ByVal ParamArray paths() As String)
         Dim objData As New DataObject(DataFormats.FileDrop, paths)
