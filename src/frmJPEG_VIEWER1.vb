@@ -2169,7 +2169,13 @@ Public Class frmJPEG_VIEWER1
     Private Sub GP_ShowHelp()
         Dim strPath As String = My.Application.Info.DirectoryPath
         Try
-            Process.Start(Path.Combine(strPath, g_cnsDocumentFile))
+            ' Mono's Process.Start opens no document on Unix (it tries to run the file itself), so
+            ' the text is handed to the desktop's opener there.
+            If Environment.OSVersion.Platform = PlatformID.Unix Then
+                Process.Start("xdg-open", """" & Path.Combine(strPath, g_cnsDocumentFile) & """")
+            Else
+                Process.Start(Path.Combine(strPath, g_cnsDocumentFile))
+            End If
         Catch ex As Exception
             MessageBox2.DialogShow(Me, ex.Message, "シンプルJPEGビューワ", MessageBoxButtons.OK, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1)
         End Try

@@ -549,15 +549,29 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub Job19_HelpHandsTheTextBesideTheProgramToTheSystemAndShowsAFailure()
+    Public Sub Job19_HelpHandsTheTextBesideTheProgramToTheOpener()
         Dim strHelp As String = Path.Combine(Path.GetDirectoryName(ProgramPath), "シンプルJPEGビューワ.txt")
         Assert.Contains("シンプルJPEGビューワ", File.ReadAllText(strHelp))
-        Using objViewer As New Viewer()
-            objViewer.Menu(9000)
-            ' Mono here finds the text but opens no document: Process.Start fails, and the
-            ' program shows why (a missing text would read "Cannot find the specified file").
-            Assert.Equal({"Access denied"}, objViewer.Messages)
-        End Using
+        ' An opener first on the PATH that records what it was given.
+        Dim strBin As String = NewFolder(), strGiven As String = Path.Combine(NewFolder(), "given")
+        File.WriteAllText(Path.Combine(strBin, "xdg-open"), "#!/bin/sh" & vbLf & "printf '%s\n' ""$@"" > """ & strGiven & ".part"" && mv """ & strGiven & ".part"" """ & strGiven & """" & vbLf)
+        Process.Start("chmod", "+x """ & Path.Combine(strBin, "xdg-open") & """").WaitForExit()
+        Dim strSearch As String = Environment.GetEnvironmentVariable("PATH")
+        Try
+            Using objViewer As New Viewer()
+                Environment.SetEnvironmentVariable("PATH", strBin & ":" & strSearch)
+                objViewer.Menu(9000)
+                Viewer.Pump(Function() File.Exists(strGiven))
+                Assert.Equal(strHelp & vbLf, File.ReadAllText(strGiven))
+                Assert.Empty(objViewer.Messages)
+                ' With no opener the program says why.
+                Environment.SetEnvironmentVariable("PATH", NewFolder())
+                objViewer.Menu(9000)
+                Assert.Single(objViewer.Messages)
+            End Using
+        Finally
+            Environment.SetEnvironmentVariable("PATH", strSearch)
+        End Try
     End Sub
 
     ''' <summary>Starts the program itself, with its settings and log under home.</summary>
