@@ -237,7 +237,8 @@ Public Class JobTests
                 .Call("GP_GetDragFiles", New String() {ProgramPath, Make(strFolder, "wide.jpg", 300, 240), Make(strFolder, "tall.jpg", 240, 300), Make(strFolder, "big.jpg", 1200, 600)}, False, Nothing)
                 .Menu(4001)
                 Assert.Equal(FormBorderStyle.None, .Form.FormBorderStyle)
-                Assert.Equal(New Size(300, 240), .Form.Size)
+                ' The window manager, mapping the window again, may first report its former size.
+                Viewer.Pump(Function() .Form.Size = New Size(300, 240), 5)
                 Viewer.Pump(AddressOf .ScreenShowsPicture, 5)
                 Dim ptCentre As Point = .Form.Location + New Size(150, 120)
                 Dim intFadein As Integer = CInt(.Field("g_intCntFadein"))
@@ -260,7 +261,7 @@ Public Class JobTests
 
                 .Menu(4000)
                 Assert.Equal(FormBorderStyle.Sizable, .Form.FormBorderStyle)
-                Assert.Equal(New Size(600, 600), .Form.ClientSize)
+                Viewer.Pump(Function() .Form.ClientSize = New Size(600, 600), 5)
             End With
         End Using
     End Sub

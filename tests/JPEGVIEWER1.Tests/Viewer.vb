@@ -5,7 +5,10 @@ Imports JPEG_VIEWER1
 ''' <summary>
 ''' The program's main form, created and shown in the test's thread as the program does, driven
 ''' through its own events (menu items, keys, clicks, drops). The modal messages and dialogs it
-''' opens are answered from a queue, and the messages' texts are kept.
+''' opens are answered from a queue, and the messages' texts are kept. As a user does, they are
+''' answered once the program waits idle: Mono lists a dialog as open and visible while it waits for
+''' the window manager to map it, before its Shown event, and the dialogs take a click only after
+''' Shown and each next click only after an idle.
 ''' </summary>
 ''' <remarks>
 ''' Form_Shown reads the process's command line. In the test host that is the host's own, which
@@ -23,6 +26,7 @@ Friend NotInheritable Class Viewer
     Private ReadOnly g_queAnswer As New Queue(Of Object)
     Private ReadOnly g_lstSeen As New List(Of Form)
     Private WithEvents g_tmrWatch As New Timer With {.Interval = 50}
+    Private g_cntQuietTicks As Integer
 
     Friend Shared ReadOnly Property Settings As JPEG_VIEWER1.My.MySettings
         Get
@@ -40,6 +44,7 @@ Friend NotInheritable Class Viewer
         ' What a previous run of the program would have saved, after its first start upgraded them.
         Settings.UpdateRequired = False
         Settings.Save()
+        AddHandler Application.Idle, AddressOf Watch
         g_tmrWatch.Start()
         Answer(DialogResult.OK)
         Form = New frmJPEG_VIEWER1()
@@ -61,7 +66,17 @@ Friend NotInheritable Class Viewer
         g_queAnswer.Enqueue(act)
     End Sub
 
+    ''' <summary>
+    ''' The timer keeps the loops turning. Mono raises no Idle inside DoEvents, so a dialog opened
+    ''' there is answered after a second.
+    ''' </summary>
     Private Sub g_tmrWatch_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles g_tmrWatch.Tick
+        g_cntQuietTicks += 1
+        If g_cntQuietTicks >= 20 Then Watch(sender, e)
+    End Sub
+
+    Private Sub Watch(ByVal sender As Object, ByVal e As EventArgs)
+        g_cntQuietTicks = 0
         For Each frmOpen As Form In Application.OpenForms.Cast(Of Form).ToList()
             If Not frmOpen.Modal OrElse Not frmOpen.Visible OrElse g_lstSeen.Contains(frmOpen) Then Continue For
             g_lstSeen.Add(frmOpen)
@@ -71,7 +86,7 @@ Friend NotInheritable Class Viewer
                 Messages.Add(CStr(fldText.GetValue(frmOpen)))
                 frmOpen.DialogResult = If(TypeOf objAnswer Is DialogResult, CType(objAnswer, DialogResult), DialogResult.Cancel)
             ElseIf TypeOf objAnswer Is Action(Of Form) Then
-                frmOpen.BeginInvoke(objAnswer, frmOpen)
+                CType(objAnswer, Action(Of Form))(frmOpen)
             Else
                 frmOpen.Close()
             End If
@@ -206,6 +221,7 @@ Friend NotInheritable Class Viewer
             Form.Close()
             Pump(Function() Form.IsDisposed)
         End If
+        RemoveHandler Application.Idle, AddressOf Watch
         g_tmrWatch.Dispose()
     End Sub
 
