@@ -482,7 +482,8 @@ Public Class JobTests
                     Dim dlgVersion As dlgShowVersion = Application.OpenForms.OfType(Of dlgShowVersion).Single()
                     Viewer.Pump(Function() dlgVersion.Visible)
                     Assert.Same(.Form, dlgVersion.Owner)
-                    Assert.Equal(.Form.Left + (.Form.Width - dlgVersion.Width) \ 2, dlgVersion.Left)
+                    ' Centred over the window, once the window manager has placed the dialog.
+                    Viewer.Pump(Function() dlgVersion.Left = .Form.Left + (.Form.Width - dlgVersion.Width) \ 2, 5)
                     Assert.Equal("シンプルJPEGビューワ", dlgVersion.LBL_TITLE.Text)
                     Assert.Equal("バージョン 1.0.0.0", dlgVersion.LBL_VERSION.Text)
                     Assert.StartsWith("Copyright", dlgVersion.LBL_COPYRIGHT.Text)
