@@ -83,6 +83,7 @@ Public Class frmJPEG_VIEWER1
 	' Directory path(s) Array
 	Private g_tblDragItem() As String																		'(typDragItem) Drag item path array
 	Private g_tblDragItemMAX As Integer = -1																'(typDragItemMAX) Drag item path array flag MAX value
+	Private ReadOnly g_lstFindPath As New List(Of String)													'(lstFindPath) Folders GP_FindJPEG is scanning
 	'jpegFile info
 	Private Structure typFile
 		Dim SEQ As Integer																					'(SEQtblFile) Sequential file no
@@ -1107,6 +1108,8 @@ Public Class frmJPEG_VIEWER1
 	' METHOD :: GP_FindJPEG
 	Private Sub GP_FindJPEG(ByVal strPathName1 As String)
 		Dim pat As String
+		' The folders being scanned, so that a shortcut back to one of them is not followed.
+		g_lstFindPath.Add(Path.GetFullPath(strPathName1).TrimEnd(Path.DirectorySeparatorChar))
 		Try ' getdirectories can cause security exception
 			' Subfolders are scanned before the folder's own files, so in sequential order a
 			' folder's subfolder pictures come before its own. Errors listing subfolders are
@@ -1117,29 +1120,33 @@ Public Class frmJPEG_VIEWER1
 		Catch
 		End Try
 		'
-		For Each fil As String In Directory.GetFiles(strPathName1)
-			If FP_CheckExtention(fil) Then
-				Dim LenJPEG As Long = New System.IO.FileInfo(fil).Length()
-                If LenJPEG < 10000 Then Continue For                    ' skip files smaller than 10000 bytes
-				g_tblFileMAX += 1
-				ReDim Preserve g_tblFile(g_tblFileMAX)
-				With g_tblFile(g_tblFileMAX)
-					.SEQ = g_tblFileMAX
-					.FILENAME = fil
-					.ERR = False
-				End With
-			ElseIf Path.GetExtension(fil).ToLower = ".lnk" Then
-				Try
-					Dim shtLink As IWshRuntimeLibrary.IWshShortcut = (New IWshRuntimeLibrary.WshShellClass).CreateShortcut(fil)
-                    Dim objPath As String = shtLink.TargetPath
-                    System.Runtime.InteropServices.Marshal.ReleaseComObject(shtLink)
-					If Directory.Exists(objPath) Then
-						GP_FindJPEG(objPath)
-					End If
-				Catch
-				End Try
-			End If
-		Next
+		Try ' getfiles can cause security exception too: the folder's files are then skipped
+			For Each fil As String In Directory.GetFiles(strPathName1)
+				If FP_CheckExtention(fil) Then
+					Dim LenJPEG As Long = New System.IO.FileInfo(fil).Length()
+					If LenJPEG < 10000 Then Continue For                    ' skip files smaller than 10000 bytes
+					g_tblFileMAX += 1
+					ReDim Preserve g_tblFile(g_tblFileMAX)
+					With g_tblFile(g_tblFileMAX)
+						.SEQ = g_tblFileMAX
+						.FILENAME = fil
+						.ERR = False
+					End With
+				ElseIf Path.GetExtension(fil).ToLower = ".lnk" Then
+					Try
+						Dim shtLink As IWshRuntimeLibrary.IWshShortcut = (New IWshRuntimeLibrary.WshShellClass).CreateShortcut(fil)
+						Dim objPath As String = shtLink.TargetPath
+						System.Runtime.InteropServices.Marshal.ReleaseComObject(shtLink)
+						If Directory.Exists(objPath) AndAlso Not g_lstFindPath.Contains(Path.GetFullPath(objPath).TrimEnd(Path.DirectorySeparatorChar), StringComparer.OrdinalIgnoreCase) Then
+							GP_FindJPEG(objPath)
+						End If
+					Catch
+					End Try
+				End If
+			Next
+		Catch
+		End Try
+		g_lstFindPath.RemoveAt(g_lstFindPath.Count - 1)
 	End Sub
     '==================================================================================================
     ' METHOD :: GP_ShowJPEG 画像表示

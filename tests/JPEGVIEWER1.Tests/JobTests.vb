@@ -71,6 +71,21 @@ Public Class JobTests
                 Assert.Equal({"有効な画像ファイルが選択されていません。"}, .Messages)
                 Assert.Equal(0, .Count)
                 Assert.False(.Form.Timer1.Enabled)
+
+                ' A folder whose listing is denied is passed over: its siblings are still scanned,
+                ' and named alone it gives the warning.
+                Dim strParent As String = NewFolder()
+                For Each strSub As String In {"s1", "s2", "s3"}
+                    Make(strParent, Path.Combine(strSub, "p.jpg"))
+                Next
+                Dim strDenied As String = Directory.GetDirectories(strParent)(0)
+                Process.Start("chmod", "000 """ & strDenied & """").WaitForExit()
+                AsNobody(Sub() .Call("GP_GetDragFiles", New String() {strParent}, False, Nothing))
+                Assert.Equal(2, .Count)
+                AsNobody(Sub() .Call("GP_GetDragFiles", New String() {strDenied}, False, Nothing))
+                Assert.Equal(2, .Messages.Count)
+                Assert.Equal(0, .Count)
+                Assert.Empty(Application.OpenForms.OfType(Of frmSYORITYU)())
             End With
         End Using
     End Sub
@@ -543,6 +558,10 @@ Public Class JobTests
                 .Drop(Shortcut(Path.Combine(NewFolder(), "file.lnk"), strFile))
                 Assert.Equal(1, .Count)
                 Assert.Equal("single.png", .Shown)
+                ' Shortcuts back to a folder being scanned are not followed.
+                Shortcut(Path.Combine(strTarget, "back.lnk"), strHolder)
+                Directory.CreateDirectory(Path.Combine(strHolder, "sub"))
+                Shortcut(Path.Combine(strHolder, "sub", "up.lnk"), strHolder)
                 .Answer(DialogResult.No)
                 .Drop(strHolder)
                 Assert.Equal(3, .Count)

@@ -16,6 +16,21 @@ Friend Module Pictures
         Return strFolder
     End Function
 
+    Private Declare Function setfsuid Lib "libc" (ByVal uid As Integer) As Integer
+
+    ''' <summary>
+    ''' Runs the action in this thread with the file rights of the user nobody, so that a folder
+    ''' denied to all stays denied when the tests run as root.
+    ''' </summary>
+    Friend Sub AsNobody(ByVal act As Action)
+        Dim intFsuid As Integer = setfsuid(65534)
+        Try
+            act()
+        Finally
+            setfsuid(intFsuid)
+        End Try
+    End Sub
+
     ''' <summary>Writes a picture in the format that its extension names and returns its path.</summary>
     Friend Function Make(ByVal folder As String, ByVal name As String, Optional ByVal width As Integer = 160, Optional ByVal height As Integer = 120) As String
         Dim strPath As String = Path.Combine(folder, name)
