@@ -417,6 +417,8 @@ Public Class frmJPEG_VIEWER1
 					If mbrSW = Windows.Forms.DialogResult.Cancel Then Exit Sub
 					If mbrSW = Windows.Forms.DialogResult.Yes Then swAppend = True
 				End If
+				' A new list, like paths from the command line, never resumes a library.
+				If Not swAppend Then g_tblCurrLibIndex = -1
 				GP_GetDragFiles(tblDrags, swAppend, e)
 			End If
 		End If
@@ -2209,9 +2211,11 @@ Public Class frmJPEG_VIEWER1
 				Case Windows.Forms.DialogResult.Yes
 					GP_GetDragFiles(tblDrags, True)
 				Case Windows.Forms.DialogResult.No
+					g_tblCurrLibIndex = -1
 					GP_GetDragFiles(tblDrags, False)
 			End Select
 		Else
+			g_tblCurrLibIndex = -1
 			GP_GetDragFiles(tblDrags, False)
 		End If
     End Sub

@@ -380,6 +380,13 @@ Public Class JobTests
                 Assert.True(.Item(7502).Checked)
                 .Menu(7501)
                 Assert.Equal("a.jpg", .Shown)
+                ' A drop that replaces the list leaves the library.
+                Dim strNew As String = NewFolder()
+                Make(strNew, "n1.jpg") : Make(strNew, "n2.jpg")
+                .Answer(DialogResult.No)
+                .Drop(strNew)
+                Assert.Equal(0, CInt(.Field("g_tblFileIX")))
+                Assert.False(.Item(7501).Checked)
             End With
         End Using
     End Sub
