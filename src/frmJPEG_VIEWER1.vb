@@ -714,10 +714,11 @@ Public Class frmJPEG_VIEWER1
 		'
 		Dim tblArg() As String = Environment.GetCommandLineArgs
 		' Element 0 is the program path, so more than one element means paths were passed in, for
-		' example by dropping onto the desktop shortcut. Such paths never resume a library.
+		' example by dropping onto the desktop shortcut. Only those paths are taken, and they
+		' never resume a library.
 		If tblArg.Length > 1 Then
 			g_tblCurrLibIndex = -1
-			GP_GetDragFiles(tblArg, False)
+			GP_GetDragFiles(tblArg.Skip(1).ToArray(), False)
 		Else
 			GP_LoadFileList()
 		End If

@@ -34,13 +34,13 @@ Public Class JobTests
         End Using
     End Sub
 
-    ''' <summary>The program's own path, which Form_Shown passes first, as the command line has it.</summary>
+    ''' <summary>The program's own path.</summary>
     Private Shared ReadOnly ProgramPath As String = GetType(frmJPEG_VIEWER1).Assembly.Location
 
     ''' <summary>Pictures f1.jpg, f2.jpg, … named on the command line, in that order.</summary>
     Private Shared Sub Named(ByVal objViewer As Viewer, ByVal count As Integer)
         Dim strFolder As String = NewFolder()
-        Dim lstPath As New List(Of String) From {ProgramPath}
+        Dim lstPath As New List(Of String)
         For ix As Integer = 1 To count
             lstPath.Add(Make(strFolder, "f" & ix & ".jpg"))
         Next
@@ -59,7 +59,7 @@ Public Class JobTests
         Dim strSmallNamed As String = Make(NewFolder(), "c.jfif", 4, 4)
         Using objViewer As New Viewer()
             With objViewer
-                .Call("GP_GetDragFiles", New String() {ProgramPath, strFolder, strSmallNamed, "/no/such/picture.jpg"}, False, Nothing)
+                .Call("GP_GetDragFiles", New String() {strFolder, strSmallNamed, "/no/such/picture.jpg"}, False, Nothing)
                 Assert.Equal(6, .Count)
                 Assert.Equal("b1.bmp", .Shown)
                 Assert.True(.Form.Timer1.Enabled)
@@ -67,7 +67,7 @@ Public Class JobTests
 
                 Dim strNothing As String = NewFolder()
                 Make(strNothing, "tiny.png", 4, 4)
-                .Call("GP_GetDragFiles", New String() {ProgramPath, strNothing}, False, Nothing)
+                .Call("GP_GetDragFiles", New String() {strNothing}, False, Nothing)
                 Assert.Equal({"有効な画像ファイルが選択されていません。"}, .Messages)
                 Assert.Equal(0, .Count)
                 Assert.False(.Form.Timer1.Enabled)
@@ -249,7 +249,7 @@ Public Class JobTests
         Dim strFolder As String = NewFolder()
         Using objViewer As New Viewer()
             With objViewer
-                .Call("GP_GetDragFiles", New String() {ProgramPath, Make(strFolder, "wide.jpg", 300, 240), Make(strFolder, "tall.jpg", 240, 300), Make(strFolder, "big.jpg", 1200, 600)}, False, Nothing)
+                .Call("GP_GetDragFiles", New String() {Make(strFolder, "wide.jpg", 300, 240), Make(strFolder, "tall.jpg", 240, 300), Make(strFolder, "big.jpg", 1200, 600)}, False, Nothing)
                 .Menu(4001)
                 Assert.Equal(FormBorderStyle.None, .Form.FormBorderStyle)
                 ' The window manager, mapping the window again, may first report its former size.
@@ -336,7 +336,7 @@ Public Class JobTests
                         End Sub)
                 .Menu(7800)
                 Assert.Equal("旅行", Viewer.Settings.LibraryTitle01)
-                Assert.Equal(3, Viewer.Settings.LibraryList01.Count)
+                Assert.Equal(2, Viewer.Settings.LibraryList01.Count)
                 Assert.True(.Item(7501).Checked)
                 Assert.Equal("旅行", .Item(7501).Text)
 

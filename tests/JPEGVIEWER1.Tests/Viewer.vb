@@ -11,9 +11,9 @@ Imports JPEG_VIEWER1
 ''' Shown and each next click only after an idle.
 ''' </summary>
 ''' <remarks>
-''' Form_Shown reads the process's command line. In the test host that is the host's own, which
-''' names no picture, so every start first warns 「有効な画像ファイルが選択されていません。」; the
-''' constructor answers that warning.
+''' Form_Shown reads the process's command line. In the test host that is the host's own, whose
+''' arguments name no file or folder, so the window starts empty; should a start warn
+''' 「有効な画像ファイルが選択されていません。」, the constructor answers that warning.
 ''' </remarks>
 Friend NotInheritable Class Viewer
     Implements IDisposable
