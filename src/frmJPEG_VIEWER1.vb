@@ -2130,10 +2130,10 @@ Public Class frmJPEG_VIEWER1
             totaltime > g_cnsFadeTime) OrElse g_intCntFadein = 1 Then
                 g_intFadeinDiff = intDiff
                 g_intFadeinTime = totaltime
-                ' Example: if a fade timed 2000 ms, the step becomes 0.057*2000/1000 = 0.114,
-                ' halving the number of steps. At full opacity the base step of 0.057 takes about
-                ' 18 steps.
-                g_dblOpacityDiff = g_cnsOpacityDiff * g_intFadeinTime / g_cnsFadeTime
+                ' The step that was timed is scaled. Example: if a fade with the base step of 0.057
+                ' timed 2000 ms, the step becomes 0.057*2000/1000 = 0.114, halving the number of
+                ' steps. At full opacity the base step takes about 18 steps.
+                g_dblOpacityDiff = g_dblOpacityDiff * g_intFadeinTime / g_cnsFadeTime
             End If
         End If
     End Sub
