@@ -25,7 +25,7 @@ Public Class frmJPEG_VIEWER1
 	Private Const g_cnsTagTimerStart As Integer = 2000																	'(TagTimerStart)
 	Private Const g_cnsTagTimerStop As Integer = 2001																	'(TagTimerStop)
 	Private Const g_cnsTagModeSeq As Integer = 3000																		'(TagModeSeq)
-	Private Const g_cnsTagModeSuhffle As Integer = 3001																	'(TagModeShuffle)
+	Private Const g_cnsTagModeShuffle As Integer = 3001																	'(TagModeShuffle)
 	Private Const g_cnsTagWindowNormal As Integer = 4000																	'(TagWindowNormal)
 	Private Const g_cnsTagWindowSimple As Integer = 4001																	'(TagWindowSimple)
 	Private Const g_cnsTagTopMost As Integer = 5000																		'(TagTopMost)
@@ -242,7 +242,7 @@ Public Class frmJPEG_VIEWER1
                     AddHandler .Click, AddressOf ContextMenuItem_Click
                 End With
                 With .Add("シャッフルモード(&M)")
-                    .Tag = g_cnsTagModeSuhffle
+                    .Tag = g_cnsTagModeShuffle
                     .ToolTipText = "[シャッフルモード]" & vbCrLf & "画像の表示順をランダムな順に変更します。"
                     AddHandler .Click, AddressOf ContextMenuItem_Click
                 End With
@@ -413,7 +413,7 @@ Public Class frmJPEG_VIEWER1
 				If g_tblFileMAX >= 0 Then
 					' With a list loaded, the user chooses Yes to append, No to replace, or Cancel
 					' to ignore the drop.
-					Dim mbrSW As DialogResult = FP_GetResultAppendMassage()
+					Dim mbrSW As DialogResult = FP_GetResultAppendMessage()
 					If mbrSW = Windows.Forms.DialogResult.Cancel Then Exit Sub
 					If mbrSW = Windows.Forms.DialogResult.Yes Then swAppend = True
 				End If
@@ -782,7 +782,7 @@ Public Class frmJPEG_VIEWER1
                 Me.Timer1.Enabled = False
             Case g_cnsTagModeSeq
                 GP_SetSortMode(False)
-            Case g_cnsTagModeSuhffle
+            Case g_cnsTagModeShuffle
                 GP_SetSortMode(True)
             Case g_cnsTagWindowNormal
                 If Me.WindowState = FormWindowState.Minimized OrElse Not Me.Visible Then
@@ -1054,7 +1054,7 @@ Public Class frmJPEG_VIEWER1
             GP_FindJPEG(sbRoot)
         Next
 		For Each sbFile As String In tblFileName
-			If FP_CheckExtention(sbFile) Then
+			If FP_CheckExtension(sbFile) Then
 				g_tblFileMAX += 1
 				ReDim Preserve g_tblFile(g_tblFileMAX)
 				With g_tblFile(g_tblFileMAX)
@@ -1125,7 +1125,7 @@ Public Class frmJPEG_VIEWER1
 		'
 		Try ' getfiles can cause security exception too: the folder's files are then skipped
 			For Each fil As String In Directory.GetFiles(strPathName1)
-				If FP_CheckExtention(fil) Then
+				If FP_CheckExtension(fil) Then
 					Dim LenJPEG As Long = New System.IO.FileInfo(fil).Length()
 					If LenJPEG < 10000 Then Continue For                    ' skip files smaller than 10000 bytes
 					g_tblFileMAX += 1
@@ -1196,8 +1196,8 @@ Public Class frmJPEG_VIEWER1
         ' A library's resume position is kept only in sequential order. Shuffle rebuilds the order
         ' on every start, so a shuffled index would point at a different file next time.
         If Not g_swShuffle AndAlso g_tblCurrLibIndex >= 0 Then g_tblLibraryCurrIndex(g_tblCurrLibIndex) = g_tblFileIX
-        Dim strFIle As String = g_tblFile(g_tblFileIX).FILENAME
-        Dim strName As String = New FileInfo(strFIle).Name
+        Dim strFile As String = g_tblFile(g_tblFileIX).FILENAME
+        Dim strName As String = New FileInfo(strFile).Name
         g_strToolTipText = " ( " & (g_tblFileIX + 1).ToString & " / " & (g_tblFileMAX + 1).ToString & " ) " & strName
         If g_swShuffle Then
             g_strToolTipText &= vbCrLf & g_cnsShuffleMode
@@ -1221,7 +1221,7 @@ Public Class frmJPEG_VIEWER1
 					If g_swFadeMode AndAlso Not g_swFirstSimple Then
 						GP_FadeOut()
 					End If
-					.Image = Image.FromFile(strFIle)
+					.Image = Image.FromFile(strFile)
 					' An image smaller than the saved borderless size on both sides gets its own
 					' size and is never enlarged. Larger images are fitted using the saved
 					' height/width ratio.
@@ -1262,7 +1262,7 @@ Public Class frmJPEG_VIEWER1
 					
 				Else
 					'
-					.Image = Image.FromFile(strFIle)
+					.Image = Image.FromFile(strFile)
 					' In the normal window, smaller images are centred at their own size rather
 					' than stretched. Larger ones use Zoom, which keeps the aspect ratio.
 					If .Image.Height < .Height AndAlso .Image.Width < .Width Then
@@ -1798,9 +1798,9 @@ Public Class frmJPEG_VIEWER1
 	'==================================================================================================
 	' METHOD :: GP_UpdContextMenu (ContextMenu flag update)
     Private Sub GP_UpdContextMenu()
-        Dim intinterval As Integer = CInt(g_intTimerInterval / 1000)
+        Dim intInterval As Integer = CInt(g_intTimerInterval / 1000)
         ' An interval not in the menu table checks the "any seconds" item instead.
-        If Array.IndexOf(g_tblInterval, intinterval) < 0 Then intinterval = g_cnsTagIntervalFree
+        If Array.IndexOf(g_tblInterval, intInterval) < 0 Then intInterval = g_cnsTagIntervalFree
         ' Same mapping as the opacity tags: 0.85 becomes 185. CInt rounds off floating-point
         ' error.
         Dim intOpacity As Integer = CInt(g_dblOpacity * 100 + 100)
@@ -1820,7 +1820,7 @@ Public Class frmJPEG_VIEWER1
                 ElseIf Tag = g_cnsTagModeSeq Then
                     itmUpd.Checked = Not g_swShuffle
                     itmUpd.Enabled = (g_tblFileMAX >= 0)
-                ElseIf Tag = g_cnsTagModeSuhffle Then
+                ElseIf Tag = g_cnsTagModeShuffle Then
                     itmUpd.Checked = g_swShuffle
                     itmUpd.Enabled = (g_tblFileMAX >= 0)
                 ElseIf Tag = g_cnsTagWindowNormal Then
@@ -1843,7 +1843,7 @@ Public Class frmJPEG_VIEWER1
         Next
         ' Timer drop-down update
         For Each itmUpd As ToolStripMenuItem In g_objDropTimer.DropDownItems
-            itmUpd.Checked = (itmUpd.Tag = intinterval)
+            itmUpd.Checked = (itmUpd.Tag = intInterval)
         Next
         ' Opacity drop-down update
         For Each itmUpd As ToolStripMenuItem In g_objDropOpacity.DropDownItems
@@ -1969,7 +1969,7 @@ Public Class frmJPEG_VIEWER1
         ' The window is hidden while the border style, size and place change, so the intermediate
         ' layouts aren't drawn.
         Me.Visible = False
-        Dim locSimple As Point = FP_GetSinpleLocation()
+        Dim locSimple As Point = FP_GetSimpleLocation()
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.None
         Me.Size = g_SimpleSize
         Me.Location = locSimple
@@ -2045,7 +2045,7 @@ Public Class frmJPEG_VIEWER1
 		If Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.Sizable Then
 			' In the bordered window, the centre is taken from where the client area sits, the
 			' place the borderless window will occupy.
-			FP_GetCenterLocation = FP_GetSinpleLocation()
+			FP_GetCenterLocation = FP_GetSimpleLocation()
 		End If
 		FP_GetCenterLocation.Y += (Me.Height \ 2)
 		FP_GetCenterLocation.X += (Me.Width \ 2)
@@ -2057,14 +2057,14 @@ Public Class frmJPEG_VIEWER1
 		End If
     End Function
     '==================================================================================================
-    ' METHOD :: FP_GetSinpleLocation
-    Private Function FP_GetSinpleLocation() As Point
-        FP_GetSinpleLocation = Me.Location()
+    ' METHOD :: FP_GetSimpleLocation
+    Private Function FP_GetSimpleLocation() As Point
+        FP_GetSimpleLocation = Me.Location()
         ' Shifting by caption and frame puts the borderless window where the client area was, so
         ' the picture doesn't jump. Example: location (100,100) with a 23 px caption and 4 px
         ' frame gives (104,127).
-        FP_GetSinpleLocation.Y += g_CaptionHeight + g_FrameBorderHeight
-        FP_GetSinpleLocation.X += g_FrameBorderWidth
+        FP_GetSimpleLocation.Y += g_CaptionHeight + g_FrameBorderHeight
+        FP_GetSimpleLocation.X += g_FrameBorderWidth
     End Function
     '==================================================================================================
     ' METHOD :: FP_GetNormalLocation
@@ -2158,8 +2158,8 @@ Public Class frmJPEG_VIEWER1
         GP_SetInitialMode()
     End Sub
     '==================================================================================================
-    ' METHOD :: FP_GetResultAppendMassage
-    Private Function FP_GetResultAppendMassage() As System.Windows.Forms.DialogResult
+    ' METHOD :: FP_GetResultAppendMessage
+    Private Function FP_GetResultAppendMessage() As System.Windows.Forms.DialogResult
         Return MessageBox2.DialogShow(Me, "ドラッグした画像リストは既存の画像リストに追加しますか？" & _
                                                     vbCrLf & "「はい」を選択すると追加されます。" & vbCrLf & _
                                                     "「いいえ」を選択すると新規画像リストが作成されます。", "シンプルJPEGビューワ", _
@@ -2208,7 +2208,7 @@ Public Class frmJPEG_VIEWER1
 	Friend Sub GetDragFiles(ByVal tblDrags() As String)
 		If g_tblFileMAX >= 0 Then
 			' Same append prompt as Form_DragDrop. Cancel ignores the paths.
-			Select Case FP_GetResultAppendMassage()
+			Select Case FP_GetResultAppendMessage()
 				Case Windows.Forms.DialogResult.Yes
 					GP_GetDragFiles(tblDrags, True)
 				Case Windows.Forms.DialogResult.No

@@ -13,20 +13,20 @@ Module modJPEG_VIEWER1
     '
     ' 戻り値：  True  ⇒ 対応拡張子  False ⇒　非対応拡張子
     '
-    Friend Function FP_CheckExtention( _
+    Friend Function FP_CheckExtension( _
                                       ByVal strFileName As String _
                                       ) As Boolean
-        Dim strExtention As String
+        Dim strExtension As String
 
         ' The extension keeps its dot and is empty when absent, so such names fall to Case Else;
         ' ToUpper makes matching ignore case.
-        strExtention = System.IO.Path.GetExtension(strFileName).ToUpper()
+        strExtension = System.IO.Path.GetExtension(strFileName).ToUpper()
 
-        Select Case strExtention
+        Select Case strExtension
             Case ".JPEG", ".JPG", ".BMP", ".PNG", ".TIF", ".TIFF", ".JFIF", ".GIF"
-                FP_CheckExtention = True
+                FP_CheckExtension = True
             Case Else
-                FP_CheckExtention = False
+                FP_CheckExtension = False
         End Select
     End Function
     '

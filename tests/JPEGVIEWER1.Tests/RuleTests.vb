@@ -9,10 +9,10 @@ Public Class RuleTests
     <Fact>
     Public Sub ExtensionsArePicturesWhateverTheirCase()
         For Each strName As String In {"a.JPG", "a.jpeg", "a.Jfif", "a.bmp", "a.png", "a.gif", "a.tif", "a.TIFF", "/x.y/a.jpg"}
-            Assert.True(FP_CheckExtention(strName), strName)
+            Assert.True(FP_CheckExtension(strName), strName)
         Next
         For Each strName As String In {"a.txt", "a.jpg.lnk", "a.jpgx", "jpg", "a.", "/x.jpg/a"}
-            Assert.False(FP_CheckExtention(strName), strName)
+            Assert.False(FP_CheckExtension(strName), strName)
         Next
     End Sub
 
