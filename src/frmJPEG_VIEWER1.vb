@@ -134,7 +134,7 @@ Public Class frmJPEG_VIEWER1
 	' Form property array(s)
 	Private g_NormalLocation As Point																		'(NormalLocation)
 	' Simple form property value(s)
-	Private g_dcmHeightPerWidth As Double																	'(dcmHeightPerWidth)
+	Private g_dblHeightPerWidth As Double																	'(dblHeightPerWidth)
 	Private g_CenterLocation As Point																		'(CenterLocation)
 	Private g_MousePosition As Point																			'(MousePosition)
 	' jpeg Image property array(s)
@@ -978,19 +978,19 @@ Public Class frmJPEG_VIEWER1
 						' are scanned like dropped folders, and file targets become single-file
 						' entries. A shortcut that can't be read is ignored.
 						Dim shtLink As IWshRuntimeLibrary.IWshShortcut = (New IWshRuntimeLibrary.WshShellClass).CreateShortcut(sbDrag)
-                        Dim objPath As String = shtLink.TargetPath
+                        Dim strTargetPath As String = shtLink.TargetPath
                         System.Runtime.InteropServices.Marshal.ReleaseComObject(shtLink)
-						If Directory.Exists(objPath) Then
+						If Directory.Exists(strTargetPath) Then
 							'
 							'Create new path entry (with the shortcut)
 							intPath += 1
 							ReDim Preserve tblPath(intPath)
-							tblPath(intPath) = objPath
-						ElseIf File.Exists(objPath) Then
+							tblPath(intPath) = strTargetPath
+						ElseIf File.Exists(strTargetPath) Then
 							' Create new file entry
 							intFile += 1
                             ReDim Preserve tblFile(intFile)
-                            tblFile(intFile) = objPath
+                            tblFile(intFile) = strTargetPath
 						End If
                     Catch ex As Exception
                     End Try
@@ -1109,22 +1109,22 @@ Public Class frmJPEG_VIEWER1
     End Sub
 	'==================================================================================================
 	' METHOD :: GP_FindJPEG
-	Private Sub GP_FindJPEG(ByVal strPathName1 As String)
+	Private Sub GP_FindJPEG(ByVal strPathName As String)
 		Dim pat As String
 		' The folders being scanned, so that a shortcut back to one of them is not followed.
-		g_lstFindPath.Add(Path.GetFullPath(strPathName1).TrimEnd(Path.DirectorySeparatorChar))
+		g_lstFindPath.Add(Path.GetFullPath(strPathName).TrimEnd(Path.DirectorySeparatorChar))
 		Try ' getdirectories can cause security exception
 			' Subfolders are scanned before the folder's own files, so in sequential order a
 			' folder's subfolder pictures come before its own. Errors listing subfolders are
 			' ignored.
-			For Each pat In Directory.GetDirectories(strPathName1) ' get sub-directories
+			For Each pat In Directory.GetDirectories(strPathName) ' get sub-directories
 				GP_FindJPEG(pat) ' recursively call this function to dig in there
 			Next
 		Catch
 		End Try
 		'
 		Try ' getfiles can cause security exception too: the folder's files are then skipped
-			For Each fil As String In Directory.GetFiles(strPathName1)
+			For Each fil As String In Directory.GetFiles(strPathName)
 				If FP_CheckExtension(fil) Then
 					Dim LenJPEG As Long = New System.IO.FileInfo(fil).Length()
 					If LenJPEG < 10000 Then Continue For                    ' skip files smaller than 10000 bytes
@@ -1138,10 +1138,10 @@ Public Class frmJPEG_VIEWER1
 				ElseIf Path.GetExtension(fil).ToLower = ".lnk" Then
 					Try
 						Dim shtLink As IWshRuntimeLibrary.IWshShortcut = (New IWshRuntimeLibrary.WshShellClass).CreateShortcut(fil)
-						Dim objPath As String = shtLink.TargetPath
+						Dim strTargetPath As String = shtLink.TargetPath
 						System.Runtime.InteropServices.Marshal.ReleaseComObject(shtLink)
-						If Directory.Exists(objPath) AndAlso Not g_lstFindPath.Contains(Path.GetFullPath(objPath).TrimEnd(Path.DirectorySeparatorChar), StringComparer.OrdinalIgnoreCase) Then
-							GP_FindJPEG(objPath)
+						If Directory.Exists(strTargetPath) AndAlso Not g_lstFindPath.Contains(Path.GetFullPath(strTargetPath).TrimEnd(Path.DirectorySeparatorChar), StringComparer.OrdinalIgnoreCase) Then
+							GP_FindJPEG(strTargetPath)
 						End If
 					Catch
 					End Try
@@ -1228,18 +1228,18 @@ Public Class frmJPEG_VIEWER1
 					If .Image.Height < g_SimpleSize.Height AndAlso .Image.Width < g_SimpleSize.Width Then
 						Me.Size = .Image.Size
 					Else
-						Dim dcmHeightPerWidth As Double = .Image.Height / .Image.Width
+						Dim dblHeightPerWidth As Double = .Image.Height / .Image.Width
 						' Worked example for a 600x600 saved size (ratio 1.0): a 1200x800 image
 						' (ratio 0.667) gets width 600 and height Fix(600*0.667)=400. An 800x1200
 						' image (ratio 1.5) gets height 600 and width Fix(600/1.5)=400.
-						If dcmHeightPerWidth <= g_dcmHeightPerWidth Then
+						If dblHeightPerWidth <= g_dblHeightPerWidth Then
 							' Horizontal Slanting Image
-							Me.Height = CInt(Fix(g_SimpleSize.Width * dcmHeightPerWidth))
+							Me.Height = CInt(Fix(g_SimpleSize.Width * dblHeightPerWidth))
 							Me.Width = g_SimpleSize.Width
 						Else
 							' Vertical Slanting Image
 							Me.Height = g_SimpleSize.Height
-							Me.Width = CInt(Fix(g_SimpleSize.Height / dcmHeightPerWidth))
+							Me.Width = CInt(Fix(g_SimpleSize.Height / dblHeightPerWidth))
 						End If
 					End If
 					.SizeMode = PictureBoxSizeMode.StretchImage
@@ -1928,8 +1928,8 @@ Public Class frmJPEG_VIEWER1
     '==================================================================================================
     ' METHOD :: GP_SetOption
     Private Sub GP_SetOption(ByVal intTag As Integer)
-        Dim swSaveMode As Integer = g_swShowImageAtOnce
-        Dim swSaveMode1 As Boolean = g_swShowSquareForm
+        Dim swSaveShowImageAtOnce As Integer = g_swShowImageAtOnce
+        Dim swSaveShowSquareForm As Boolean = g_swShowSquareForm
         Select Case intTag
             Case g_cnsTagOption1
                 g_swShowImageAtOnce = 0
@@ -1943,13 +1943,13 @@ Public Class frmJPEG_VIEWER1
                 g_swShowSquareForm = True
         End Select
         ' Option changes are written to My.Settings at once rather than only on close.
-        If g_swShowImageAtOnce <> swSaveMode OrElse g_swShowSquareForm <> swSaveMode1 Then
+        If g_swShowImageAtOnce <> swSaveShowImageAtOnce OrElse g_swShowSquareForm <> swSaveShowSquareForm Then
             With My.Settings
                 .ShowImageAtOnce = g_swShowImageAtOnce
                 .ShowSquareForm = g_swShowSquareForm
             End With
             ' A change to square mode forces the bordered window and squares it straight away.
-            If g_swShowSquareForm <> swSaveMode1 Then
+            If g_swShowSquareForm <> swSaveShowSquareForm Then
                 GP_SetWindowStyle(False)
                 GP_FormToSquare()
             End If
@@ -1963,7 +1963,7 @@ Public Class frmJPEG_VIEWER1
         ' ratio decides whether each picture fits by width or by height.
         g_NormalLocation = Me.Location
         g_SimpleSize = Me.ClientSize
-        g_dcmHeightPerWidth = g_SimpleSize.Height / g_SimpleSize.Width
+        g_dblHeightPerWidth = g_SimpleSize.Height / g_SimpleSize.Width
         g_CenterLocation.Y = g_NormalLocation.Y + (g_SimpleSize.Height \ 2)
         g_CenterLocation.X = g_NormalLocation.X + (g_SimpleSize.Width \ 2)
         ' The window is hidden while the border style, size and place change, so the intermediate
