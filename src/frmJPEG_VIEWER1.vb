@@ -757,7 +757,7 @@ Public Class frmJPEG_VIEWER1
                 End If
             Case Is <= 200
                 ' Opacity tag back to a fraction: 185 gives (185-100)/100 = 0.85.
-                g_dblOpacity = (Double.Parse(intTag) - 100) / 100
+                g_dblOpacity = (intTag - 100) / 100
                 Me.Opacity = g_dblOpacity
             Case g_cnsTagForward
                 If g_tblFileMAX >= 0 Then GP_ShowJPEG()
@@ -1470,7 +1470,6 @@ Public Class frmJPEG_VIEWER1
     Private Function FP_GetLibraryList(ByVal intIndex As Integer) As String()
         ' Negative means no library and gives Nothing. Callers pass a real slot index.
         If intIndex < 0 Then Return Nothing
-        Dim objtmp As Collections.Specialized.StringCollection = New Collections.Specialized.StringCollection
         With My.Settings
             Select Case intIndex
                 Case 0 : FP_GetLibraryList = FP_GetArrayFromCollection(.LibraryList01)
@@ -1501,17 +1500,15 @@ Public Class frmJPEG_VIEWER1
     ' METHOD :: FP_GetArrayFromCollection
     Private Function FP_GetArrayFromCollection(ByVal tblCol As Collections.Specialized.StringCollection) As String()
         Dim ix As Integer = 0
-        ' An empty collection gives a zero-length array, since Dim ToBe(-1) declares no elements.
-        Dim ToBe(tblCol.Count - 1) As String
-        Dim SbList As String
+        ' An empty collection gives a zero-length array, since Dim tblList(-1) declares no elements.
+        Dim tblList(tblCol.Count - 1) As String
         With tblCol.GetEnumerator
             While .MoveNext
-                SbList = .Current
-                ToBe(ix) = SbList
+                tblList(ix) = .Current
                 ix += 1
             End While
         End With
-        Return DirectCast(ToBe.Clone(), String())
+        Return tblList
     End Function
 
 	'==================================================================================================
@@ -1882,15 +1879,15 @@ Public Class frmJPEG_VIEWER1
                 With CType(itmUpd, ToolStripMenuItem)
                     Select Case .Tag
                         Case g_cnsTagOption1
-                            .Checked = CBool(g_swShowImageAtOnce = 0)
+                            .Checked = (g_swShowImageAtOnce = 0)
                         Case g_cnsTagOption2
-                            .Checked = CBool(g_swShowImageAtOnce = 1)
+                            .Checked = (g_swShowImageAtOnce = 1)
                         Case g_cnsTagOption3
-                            .Checked = CBool(g_swShowImageAtOnce = 2)
+                            .Checked = (g_swShowImageAtOnce = 2)
                         Case g_cnsTagOption4
-                            .Checked = CBool(Not g_swShowSquareForm)
+                            .Checked = Not g_swShowSquareForm
                         Case g_cnsTagOption5
-                            .Checked = CBool(g_swShowSquareForm)
+                            .Checked = g_swShowSquareForm
                     End Select
                 End With
             End If
