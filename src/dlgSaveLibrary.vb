@@ -160,7 +160,7 @@ Friend Class dlgSaveLibrary
         '' 入力・変更が行なわれていなければ、ダイアログを閉じる。
         If Not Me.g_clsNotUpdate.NotUpdate Then
             '' 入力／変更が行なわれていない時
-            Call MessageBox2.DialogShow(Me, "どの項目も入力／変更が行なわれていません。", "シンプルJPEGビューワ", _
+            Call MessageBox2.DialogShow(Me, "どの項目も入力／変更が行なわれていません。", g_cnsTitle, _
                                         MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
             ' The dialog stays open here; Esc still cancels.
             Exit Sub
@@ -269,7 +269,7 @@ Friend Class dlgSaveLibrary
         ' Messages are gathered first so that one box lists every problem; returning False keeps
         ' the dialog open.
         If strMsg.Length <> 0 Then
-            Call MessageBox2.DialogShow(Me, strMsg, "シンプルJPEGビューワ", _
+            Call MessageBox2.DialogShow(Me, strMsg, g_cnsTitle, _
                                         MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
             Return False
         End If

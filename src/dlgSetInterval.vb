@@ -151,7 +151,7 @@ Friend Class dlgSetInterval
         '' 入力・変更が行なわれていなければ、ダイアログを閉じる。
         If Not Me.g_clsNotUpdate.NotUpdate Then
             '' 入力／変更が行なわれていない時
-            Call MessageBox2.DialogShow(Me, "どの項目も入力／変更が行なわれていません。", "シンプルJPEGビューワ", _
+            Call MessageBox2.DialogShow(Me, "どの項目も入力／変更が行なわれていません。", g_cnsTitle, _
                                         MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
             Exit Sub
         End If

@@ -1081,7 +1081,7 @@ Public Class frmJPEG_VIEWER1
             End If
             GP_StartDisplay()
         Else
-            MessageBox2.DialogShow(Me, "有効な画像ファイルが選択されていません。", "シンプルJPEGビューワ", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
+            MessageBox2.DialogShow(Me, "有効な画像ファイルが選択されていません。", g_cnsTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
             GP_SetInitialMode()
         End If
     End Sub
@@ -1181,7 +1181,7 @@ Public Class frmJPEG_VIEWER1
                     g_swTimerEnabled = False
                     Timer1.Enabled = False
                     MessageBox2.DialogShow(Me, "表示できるファイルが指定されていません。", _
-                        "シンプルJPEGビューワ", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
+                        g_cnsTitle, MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
                     If g_swSimpleWindow Then
                         GP_ChangeToNormalWindow()
                         g_swSimpleWindow = False
@@ -1695,7 +1695,7 @@ Public Class frmJPEG_VIEWER1
     Private Sub GP_ClearLibrary()
         Dim strMessage As String = "ライブラリの全リストを消去します。" & vbCrLf & vbCrLf
         strMessage &= "よろしいですね？"
-        If MessageBox2.DialogShow(Me, strMessage, "シンプルJPEGビューワ", MessageBoxButtons.YesNo, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1) = Windows.Forms.DialogResult.Yes Then
+        If MessageBox2.DialogShow(Me, strMessage, g_cnsTitle, MessageBoxButtons.YesNo, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1) = Windows.Forms.DialogResult.Yes Then
             For ix As Integer = 0 To 19
                 GP_SetLibraryTitle(ix, String.Empty)
                 GP_SetLibraryList(ix, Nothing)
@@ -1720,7 +1720,7 @@ Public Class frmJPEG_VIEWER1
         ' g_swShowImageAtOnce: 0 asks, 1 loads straight away, 2 discards. Declining or option 2
         ' also clears the saved list.
         If g_swShowImageAtOnce = 0 Then
-            If MessageBox2.DialogShow(Me, "前回保存されている画像リストから表示を続けますか？", "シンプルJPEGビューワ", MessageBoxButtons.YesNo, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1) <> Windows.Forms.DialogResult.Yes Then
+            If MessageBox2.DialogShow(Me, "前回保存されている画像リストから表示を続けますか？", g_cnsTitle, MessageBoxButtons.YesNo, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1) <> Windows.Forms.DialogResult.Yes Then
                 GP_ClearListJpeg()
                 Exit Sub
             End If
@@ -1996,12 +1996,12 @@ Public Class frmJPEG_VIEWER1
             ' If the desktop shortcut already exists, this item offers to delete it instead of
             ' creating another.
             If File.Exists(strPathName) Then
-                If MessageBox2.DialogShow(Me, "デスクトップショートカットは既に作成されています。" & vbCrLf & vbCrLf & "このショートカットを削除しますか？", "シンプルJPEGビューワ", MessageBoxButtons.YesNo, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1) = Windows.Forms.DialogResult.Yes Then
+                If MessageBox2.DialogShow(Me, "デスクトップショートカットは既に作成されています。" & vbCrLf & vbCrLf & "このショートカットを削除しますか？", g_cnsTitle, MessageBoxButtons.YesNo, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1) = Windows.Forms.DialogResult.Yes Then
                     Try
                         File.Delete(strPathName)
                     Catch ex As Exception
                         MessageBox2.DialogShow(Me, "デスクトップショートカットの削除に失敗しました。" & vbCrLf & ex.Message & vbCrLf & strPathName, _
-                        "シンプルJPEGビューワ", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
+                        g_cnsTitle, MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
                     End Try
                 End If
                 Exit Sub
@@ -2011,7 +2011,7 @@ Public Class frmJPEG_VIEWER1
             "表示名：" & My.Application.Info.Title & vbCrLf _
             & "作成先：" & strPathName & vbCrLf _
             & "リンク：" & strLinkTarget, _
-            "シンプルJPEGビューワ", MessageBoxButtons.YesNo, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1) <> Windows.Forms.DialogResult.Yes Then
+            g_cnsTitle, MessageBoxButtons.YesNo, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1) <> Windows.Forms.DialogResult.Yes Then
                 Exit Sub
             End If
             If Me.Timer1.Enabled Then Timer1.Enabled = False
@@ -2032,7 +2032,7 @@ Public Class frmJPEG_VIEWER1
             End If
         Catch ex As Exception
             Dim strMessage As String = "デスクトップショートカットの作成に失敗しました。" & vbCrLf & ex.Message
-            MessageBox2.DialogShow(Me, strMessage, "シンプルJPEGビューワ", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
+            MessageBox2.DialogShow(Me, strMessage, g_cnsTitle, MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
         End Try
     End Sub
     '==================================================================================================
@@ -2159,7 +2159,7 @@ Public Class frmJPEG_VIEWER1
     Private Function FP_GetResultAppendMessage() As System.Windows.Forms.DialogResult
         Return MessageBox2.DialogShow(Me, "ドラッグした画像リストは既存の画像リストに追加しますか？" & _
                                                     vbCrLf & "「はい」を選択すると追加されます。" & vbCrLf & _
-                                                    "「いいえ」を選択すると新規画像リストが作成されます。", "シンプルJPEGビューワ", _
+                                                    "「いいえ」を選択すると新規画像リストが作成されます。", g_cnsTitle, _
                                                     MessageBoxButtons.YesNoCancel, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
     End Function
     '==================================================================================================
@@ -2184,7 +2184,7 @@ Public Class frmJPEG_VIEWER1
                 Process.Start(Path.Combine(strPath, g_cnsDocumentFile))
             End If
         Catch ex As Exception
-            MessageBox2.DialogShow(Me, ex.Message, "シンプルJPEGビューワ", MessageBoxButtons.OK, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1)
+            MessageBox2.DialogShow(Me, ex.Message, g_cnsTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1)
         End Try
     End Sub
     '==================================================================================================
