@@ -706,6 +706,12 @@ Public Class frmJPEG_VIEWER1
     '==================================================================================================
 	' METHOD :: frmJPEG_VIEWER1 Shown イベントハンドラ
 	Private Sub Form_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
+		' .NET raises Shown once. Mono raises it again each time the window is hidden and shown
+		' before this handler returns, as the switch to the borderless window does; those calls
+		' would start the list anew without end, so they do nothing.
+		Static swCalled As Boolean
+		If swCalled Then Exit Sub
+		swCalled = True
 		GP_SetCurrentPictureBox(False)
 		GP_SetInitialMode()
 		If g_swShowSquareForm AndAlso Not g_swSimpleWindow Then

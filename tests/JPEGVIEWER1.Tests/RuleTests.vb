@@ -186,4 +186,21 @@ Public Class RuleTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' Mono raises Shown again when the window is hidden and shown before the first Shown has
+    ''' returned, as the switch to the borderless window at the start does. The start must not run
+    ''' again, which would drop the list and start it anew without end.
+    ''' </summary>
+    <Fact>
+    Public Sub TheStartRunsOnceThoughShownIsRaisedAgain()
+        Using objViewer As New Viewer(Sub(s) s.SimpleWindow = True)
+            With objViewer
+                .Call("GP_GetDragFiles", New String() {Make(NewFolder(), "a.jpg")}, False, Nothing)
+                Viewer.Raise(.Form, "OnShown", EventArgs.Empty)
+                Assert.Equal(1, .Count)
+                Assert.Equal(FormBorderStyle.None, .Form.FormBorderStyle)
+            End With
+        End Using
+    End Sub
+
 End Class
